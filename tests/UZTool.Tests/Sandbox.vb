@@ -87,15 +87,20 @@ Public Class Sandbox
         Return "^" & Regex.Replace(text, "[\\.^$|()\[\]{}*+?]", "\$0") & "$"
     End Function
 
+    ''' <summary>The ids of the visible windows whose names match pattern.</summary>
+    Private Shared Function Search(ByVal pattern As String) As String()
+        Return Xdotool("search --onlyvisible --name " & Quote(pattern)).Split({ControlChars.Lf}, StringSplitOptions.RemoveEmptyEntries)
+    End Function
+
     Public Shared Function Shows(ByVal pattern As String) As Boolean
-        Return Xdotool("search --onlyvisible --name " & Quote(pattern)) <> ""
+        Return Search(pattern).Length > 0
     End Function
 
     ''' <summary>The first visible window whose name matches pattern, waited for.</summary>
     Public Shared Function Window(ByVal pattern As String) As String
         For tries As Integer = 1 To 120
-            Dim ids As String = Xdotool("search --onlyvisible --name " & Quote(pattern))
-            If ids <> "" Then Return ids.Split(ControlChars.Lf)(0)
+            Dim ids As String() = Search(pattern)
+            If ids.Length > 0 Then Return ids(0)
             Thread.Sleep(250)
         Next
         Throw New TimeoutException("No window named " & pattern)
@@ -111,7 +116,7 @@ Public Class Sandbox
         Dim id As String = Window(Named(button))
         Xdotool("mousemove --window " & id & " 5 5 click 1")
         For tries As Integer = 1 To 40
-            If Not Xdotool("search --onlyvisible --name " & Quote(Named(button))).Split(ControlChars.Lf).Contains(id) Then Return
+            If Not Search(Named(button)).Contains(id) Then Return
             Thread.Sleep(100)
         Next
     End Sub
