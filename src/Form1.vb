@@ -64,9 +64,9 @@ Public Class Form1
                 i_Key = Registry.ClassesRoot.OpenSubKey("ut2004\Shell\open\command", False)
                 CheminUCC = i_Key.GetValue("")
                 If Not CheminUCC = "" Then
-                    ' Keeps the command text up to and including its last backslash and appends
-                    ' ucc.exe.
-                    CheminUCC = Mid(CheminUCC, 1, InStrRev(CheminUCC, "\")) & "ucc.exe"
+                    ' Keeps the command text up to and including its last backslash, without the
+                    ' quotes around a quoted game path, and appends ucc.exe.
+                    CheminUCC = Replace(Mid(CheminUCC, 1, InStrRev(CheminUCC, "\")), Chr(34), "") & "ucc.exe"
                 End If
             End If
 
@@ -113,7 +113,7 @@ Public Class Form1
             End If
             If Overwrite = Windows.Forms.DialogResult.Yes Or Dir(folderhere & destinationfile) = "" Or AskConfirmation = "0" Then
                 ' Waiting for UCC to exit is needed so the check below sees its output.
-                Shell(CheminUCC & " decompress " & Chr(34) & sourcefile & Chr(34), AppWinStyle.Hide, True)
+                Shell(Chr(34) & CheminUCC & Chr(34) & " decompress " & Chr(34) & sourcefile & Chr(34), AppWinStyle.Hide, True)
             End If
 
             ' A declined overwrite leaves the old file in place, so only a missing output switches
@@ -148,7 +148,7 @@ Public Class Form1
                     ' TempFolder from GetTempPath ends with a backslash. UCC writes its output
                     ' beside its input, so the result appears in TempFolder under destinationfile.
                     FileCopy(sourcefile, TempFolder & archivename)
-                    Shell(CheminUCC & " decompress " & Chr(34) & TempFolder & archivename & Chr(34), AppWinStyle.Hide, True) 'Decompress the file in the Windows Temp folder
+                    Shell(Chr(34) & CheminUCC & Chr(34) & " decompress " & Chr(34) & TempFolder & archivename & Chr(34), AppWinStyle.Hide, True) 'Decompress the file in the Windows Temp folder
                     FileCopy(TempFolder & destinationfile, FolderBrowserDialog1.SelectedPath & "\" & destinationfile) 'Move decompressed file from Windows Temp folder to the user folder  selected
                     ' Both temp copies are removed after the result is copied out.
                     Kill(TempFolder & destinationfile)
@@ -172,7 +172,7 @@ Public Class Form1
                 Overwrite = MessageBox.Show("The file " & archivename & ".uz2 exist in this folder. Do you want to overwrite it?", "Overwrite file?", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
             End If
             If Overwrite = Windows.Forms.DialogResult.Yes Or Dir(sourcefile & ".uz2") = "" Or AskConfirmation = "0" Then
-                Shell(CheminUCC & " compress " & Chr(34) & sourcefile & Chr(34), AppWinStyle.Hide, True) 'Compress the file
+                Shell(Chr(34) & CheminUCC & Chr(34) & " compress " & Chr(34) & sourcefile & Chr(34), AppWinStyle.Hide, True) 'Compress the file
             End If
 
             ' Same path as sourcefile & ".uz2"; if it is absent after UCC ran, the write beside
@@ -191,7 +191,7 @@ Public Class Form1
                     End If
                     If OverwriteSelected = Windows.Forms.DialogResult.Yes Or Dir(FolderBrowserDialog1.SelectedPath & "\" & archivename & ".uz2") = "" Or AskConfirmation = "0" Then 'Copy the file in Windows Temp folder (Ucc bug)
                         FileCopy(sourcefile, TempFolder & archivename)
-                        Shell(CheminUCC & " compress " & Chr(34) & TempFolder & archivename & Chr(34), AppWinStyle.Hide, True) 'Compress the file in the Windows Temp folder
+                        Shell(Chr(34) & CheminUCC & Chr(34) & " compress " & Chr(34) & TempFolder & archivename & Chr(34), AppWinStyle.Hide, True) 'Compress the file in the Windows Temp folder
                         ' UCC leaves archivename & ".uz2" in TempFolder.
                         FileCopy(TempFolder & archivename & ".uz2", FolderBrowserDialog1.SelectedPath & "\" & archivename & ".uz2") 'Move compressed file from Windows Temp folder to the user folder  selected
                         Kill(TempFolder & archivename & ".uz2")
@@ -253,7 +253,8 @@ Public Class Form1
 
         Catch objException As Security.SecurityException
             MessageBox.Show("Can't write to registry. Check your user rights")
-        Catch
+        Catch objException As Exception
+            MessageBox.Show("Can't write to registry. " & objException.Message)
         End Try
         Me.Close()
     End Sub
@@ -301,7 +302,7 @@ Public Class Form1
 
             MessageBox.Show("Files successfully registered")
 
-        Catch objException As Security.SecurityException
+        Catch objException As Exception When TypeOf objException Is Security.SecurityException Or TypeOf objException Is UnauthorizedAccessException
             MessageBox.Show("Can't write to registry. Check your user rights")
         Catch
         End Try
@@ -327,7 +328,7 @@ Public Class Form1
 
             MessageBox.Show("Files successfully unregistered")
 
-        Catch objException As Security.SecurityException
+        Catch objException As Exception When TypeOf objException Is Security.SecurityException Or TypeOf objException Is UnauthorizedAccessException
             MessageBox.Show("Can't write to registry. Check your user rights")
         Catch
         End Try

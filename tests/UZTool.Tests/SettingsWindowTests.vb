@@ -41,6 +41,13 @@ Public Class SettingsWindowTests
             Assert.True(box.KeyExists(Settings))
             Assert.Null(box.GetValue(Settings, "UCC"))
             Assert.Null(box.GetValue(Settings, "AskConfirmation"))
+
+            ' A quoted game path gives the same ucc.exe, without the quote.
+            box.SetValues("HKCR\ut2004\Shell\open\command", "", """/opt/ut/System\UT2004.exe"" ""%1""")
+            program = box.Start()
+            Window(Named(" /opt/ut/System\ucc.exe"))
+            Click("^&CANCEL$")
+            AssertExits(program)
         End Using
     End Sub
 
