@@ -27,7 +27,7 @@ Partial Class Form1
     Friend WithEvents lbl_about1 As System.Windows.Forms.Label
     Friend WithEvents lbl_about3 As System.Windows.Forms.LinkLabel
     Friend WithEvents chk_askconfirmation As System.Windows.Forms.CheckBox
-    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents btn_cancel As System.Windows.Forms.Button
     Friend WithEvents txt_ucc As System.Windows.Forms.Label
     Friend WithEvents Picture1 As System.Windows.Forms.PictureBox
     Friend WithEvents lbl_askconfirmation As System.Windows.Forms.Label
@@ -43,7 +43,7 @@ Partial Class Form1
         Me.lbl_about1 = New System.Windows.Forms.Label
         Me.lbl_about3 = New System.Windows.Forms.LinkLabel
         Me.chk_askconfirmation = New System.Windows.Forms.CheckBox
-        Me.Button1 = New System.Windows.Forms.Button
+        Me.btn_cancel = New System.Windows.Forms.Button
         Me.txt_ucc = New System.Windows.Forms.Label
         Me.Picture1 = New System.Windows.Forms.PictureBox
         Me.lbl_askconfirmation = New System.Windows.Forms.Label
@@ -161,17 +161,17 @@ Partial Class Form1
         Me.chk_askconfirmation.Size = New System.Drawing.Size(16, 16)
         Me.chk_askconfirmation.TabIndex = 5
         '
-        'Button1
+        'btn_cancel
         '
-        Me.Button1.BackColor = System.Drawing.Color.FromArgb(CType(CType(38, Byte), Integer), CType(CType(59, Byte), Integer), CType(CType(126, Byte), Integer))
-        Me.Button1.FlatStyle = System.Windows.Forms.FlatStyle.Popup
-        Me.Button1.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Bold)
-        Me.Button1.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(207, Byte), Integer), CType(CType(0, Byte), Integer))
-        Me.Button1.Location = New System.Drawing.Point(385, 174)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(88, 22)
-        Me.Button1.TabIndex = 1
-        Me.Button1.Text = "&CANCEL"
+        Me.btn_cancel.BackColor = System.Drawing.Color.FromArgb(CType(CType(38, Byte), Integer), CType(CType(59, Byte), Integer), CType(CType(126, Byte), Integer))
+        Me.btn_cancel.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.btn_cancel.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Bold)
+        Me.btn_cancel.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(207, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.btn_cancel.Location = New System.Drawing.Point(385, 174)
+        Me.btn_cancel.Name = "btn_cancel"
+        Me.btn_cancel.Size = New System.Drawing.Size(88, 22)
+        Me.btn_cancel.TabIndex = 1
+        Me.btn_cancel.Text = "&CANCEL"
         '
         'txt_ucc
         '
@@ -211,7 +211,7 @@ Partial Class Form1
         Me.ClientSize = New System.Drawing.Size(494, 200)
         Me.Controls.Add(Me.lbl_askconfirmation)
         Me.Controls.Add(Me.txt_ucc)
-        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.btn_cancel)
         Me.Controls.Add(Me.chk_askconfirmation)
         Me.Controls.Add(Me.lbl_about3)
         Me.Controls.Add(Me.lbl_about1)
