@@ -41,7 +41,7 @@ Public Class Form1
         ' The top-left pixel sets the transparent colour, and the same colour becomes the
         ' TransparencyKey, so the borderless window takes the outline of the image.
         ReplaceColour.MakeTransparent(ReplaceColour.GetPixel(0, 0))
-        Me.BackgroundImage = DirectCast(ReplaceColour, Image)
+        Me.BackgroundImage = ReplaceColour
         Me.TransparencyKey = ReplaceColour.GetPixel(0, 0)
 
         'Use the last UCC path or try to set in on load
@@ -52,7 +52,7 @@ Public Class Form1
             i_Key = Registry.CurrentUser.CreateSubKey(CleUZTool)
             ' With no stored value the default "1" keeps overwrite confirmation on.
             AskConfirmation = i_Key.GetValue("AskConfirmation", "1")
-            If AskConfirmation = "0" Then : chk_askconfirmation.Checked = False : End If
+            If AskConfirmation = "0" Then chk_askconfirmation.Checked = False
 
             i_Key = Registry.CurrentUser.CreateSubKey(CleUZTool)
             ' A missing "UCC" value returns Nothing, which VB's = treats as "", so the next test
@@ -130,7 +130,7 @@ Public Class Form1
         '
         If GetCommandLineArgs(0) = "folder" Or GoToAnotherFolder = True Then
             Me.Hide()
-            If GoToAnotherFolder = Not True Then
+            If Not GoToAnotherFolder Then
                 FolderBrowserDialog1.Description = "Select the extraction path"
             Else
                 FolderBrowserDialog1.Description = "Can't extract file in this folder. Please select another location."
@@ -161,7 +161,7 @@ Public Class Form1
         '
         'COMMAND COMPRESS "FILE"
         '
-        If GetCommandLineArgs()(0) = "compress" Then
+        If GetCommandLineArgs(0) = "compress" Then
             Me.Hide()
 
             'Test if the compressed file exist in the folder
@@ -208,9 +208,7 @@ Public Class Form1
         ' Command() holds only the text after the executable name. The registry verbs write it as
         ' verb§"path", so element 0 is the verb and element 1 the quoted path. With no arguments
         ' Split returns one empty element, so index 0 still exists and matches no verb.
-        Dim CommandLine As String = Command()
-        Dim Separator As String = "§"
-        Return CommandLine.Split(Separator.ToCharArray())
+        Return Command().Split("§"c)
 
     End Function
 
@@ -220,7 +218,7 @@ Public Class Form1
     Private Sub btn_ucc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_ucc.Click
         FolderBrowserDialog1.Description = "Select UCC.exe path (E.g.: C:\UT2004\System\)"
         ' The dialog is shared by every prompt, so each use sets its own Description and options.
-        FolderBrowserDialog1.ShowNewFolderButton = Not True
+        FolderBrowserDialog1.ShowNewFolderButton = False
         Dim VoirFolder As DialogResult = FolderBrowserDialog1.ShowDialog()
         If VoirFolder = Windows.Forms.DialogResult.OK Then
 
@@ -347,8 +345,8 @@ Public Class Form1
             ' Screen position is used instead of e.Location, so drags from any child control give
             ' the same result. Form Left 100 and mouse X 150 give an offset of -50; the mouse at
             ' 200 then puts Left at 150.
-            Dim offsetX As Integer = 0 - MousePosition.X + Left
-            Dim offsetY As Integer = 0 - MousePosition.Y + Top
+            Dim offsetX As Integer = -MousePosition.X + Left
+            Dim offsetY As Integer = -MousePosition.Y + Top
             mouseOffset = New Point(offsetX, offsetY)
             isMouseDown = True
         End If
